@@ -161,6 +161,16 @@ namespace AlnoTec {
     }
     
     /// <summary>
+    /// The control's coclass interface: the dispatch interface and its events together, with
+    /// DaldeRexCtrlClass as the class that "new DaldeRexCtrl()" creates.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImport]
+    [System.Runtime.InteropServices.Guid("424803F4-515D-4659-B34E-98828091503D")]
+    [System.Runtime.InteropServices.CoClass(typeof(DaldeRexCtrlClass))]
+    public interface DaldeRexCtrl : _DDaldeRexCtrl, _DDaldeRexCtrlEvents_Event {
+    }
+    
+    /// <summary>
     /// Outgoing event interface, dispatch-only like the control interface. The DispIds here are
     /// numbered separately from _DDaldeRexCtrl, so Draw and Redraw both using 1 is not a clash.
     /// </summary>
@@ -201,6 +211,27 @@ namespace AlnoTec {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(6)]
         void RButtonUp(uint lFlag, [System.Runtime.InteropServices.ComAliasName("stdole.OLE_XPOS_PIXELS")] int x, [System.Runtime.InteropServices.ComAliasName("stdole.OLE_YPOS_PIXELS")] int y);
+    }
+
+    /// <summary>
+    /// The managed view of _DDaldeRexCtrlEvents. The runtime creates the named provider for a COM
+    /// object that implements this interface and routes every add and remove through it.
+    /// </summary>
+    [System.Runtime.InteropServices.ComVisible(false)]
+    [System.Runtime.InteropServices.ComEventInterface(typeof(_DDaldeRexCtrlEvents), typeof(_DDaldeRexCtrlEvents_EventProvider))]
+    public interface _DDaldeRexCtrlEvents_Event {
+        
+        event _DDaldeRexCtrlEvents_DrawEventHandler Draw;
+        
+        event _DDaldeRexCtrlEvents_MouseMoveEventHandler MouseMove;
+        
+        event _DDaldeRexCtrlEvents_LButtonDownEventHandler LButtonDown;
+        
+        event _DDaldeRexCtrlEvents_LButtonUpEventHandler LButtonUp;
+        
+        event _DDaldeRexCtrlEvents_RButtonDownEventHandler RButtonDown;
+        
+        event _DDaldeRexCtrlEvents_RButtonUpEventHandler RButtonUp;
     }
 
     /// <summary>
