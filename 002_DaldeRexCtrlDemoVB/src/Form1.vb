@@ -69,8 +69,11 @@ Public Class Form1
 
         strToolName = TextBox1.Text
         ToolId = AxDaldeRexCtrl1.GetTool(strToolName)
-        ' Text that is empty or not a whole number throws an InvalidCastException here.
-        Propid = CType(TextBox2.Text, Integer)
+        ' Text that is empty or not a whole number is reported, and no value is read.
+        If Not Integer.TryParse(TextBox2.Text, Propid) Then
+            System.Windows.Forms.MessageBox.Show("工具ID必须是整数", "获取工具数据")
+            Exit Sub
+        End If
         Val = 0.0
         ' The Object is seeded with a Double 0.0 before GetValue fills it by reference.
         ValStr = Val
