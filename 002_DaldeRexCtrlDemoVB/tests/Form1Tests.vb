@@ -33,7 +33,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    ' Clicks GET_TOOLDATA and gives the text of the message box it shows, which is closed, or Nothing.
+    ' Clicks GET_TOOLDATA and gives the caption of the message box it shows, which is closed, or Nothing.
     Private Function ClickToolData(form As Form) As String
         Dim shown As String = Nothing
         Dim closer As New Timer() With {.Interval = 100}
