@@ -3,14 +3,13 @@ namespace AlnoTec {
     
     
     /// <summary>
-    /// Dispatch-only interface (InterfaceType 2 is IDispatch, TypeLibType 4096 is dispatchable), so
-    /// every call is late-bound through Invoke by DispId. Member order here does not matter, but
-    /// each DispId and the Guid must match the control's type library exactly, or calls reach the
-    /// wrong member or fail.
+    /// Dispatch-only interface, so every call is late-bound through Invoke by DispId. Member order
+    /// here does not matter, but each DispId and the Guid must match the control's type library
+    /// exactly, or calls reach the wrong member or fail.
     /// </summary>
     [System.Runtime.InteropServices.ComImport]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4096)))]
-    [System.Runtime.InteropServices.InterfaceType(((short)(2)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
+    [System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     [System.Runtime.InteropServices.Guid("424803F4-515D-4659-B34E-98828091503D")]
     public interface _DDaldeRexCtrl {
         
@@ -175,9 +174,9 @@ namespace AlnoTec {
     /// numbered separately from _DDaldeRexCtrl, so Draw and Redraw both using 1 is not a clash.
     /// </summary>
     [System.Runtime.InteropServices.ComImport]
-    [System.Runtime.InteropServices.TypeLibType(((short)(4096)))]
+    [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     [System.Runtime.InteropServices.Guid("615951AD-8EF9-4189-84B7-34097500AA39")]
-    [System.Runtime.InteropServices.InterfaceType(((short)(2)))]
+    [System.Runtime.InteropServices.InterfaceType(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DDaldeRexCtrlEvents {
         
         /// <summary>
