@@ -21,29 +21,11 @@ namespace AlnoTec
 		private void Init()
 		{
 			IConnectionPoint ppCP = null;
-			Guid riid = new Guid(new byte[16]
-			{
-				173,
-				81,
-				89,
-				97,
-				249,
-				142,
-				137,
-				65,
-				132,
-				183,
-				52,
-				9,
-				117,
-				0,
-				170,
-				57
-			});
+			Guid riid = typeof(_DDaldeRexCtrlEvents).GUID;
 			// If the control has no matching connection point, this call fails and the
 			// subscription throws before any sink is added.
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
-			m_ConnectionPoint = (IConnectionPoint)ppCP;
+			m_ConnectionPoint = ppCP;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 
