@@ -22,9 +22,9 @@ namespace AlnoTec
 					{
 						return;
 					}
-					foreach (_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper in m_aEventSinkHelpers)
+					foreach (_DDaldeRexCtrlEvents_SinkHelper sinkHelper in m_aEventSinkHelpers)
 					{
-						m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 					}
 					Marshal.ReleaseComObject(m_ConnectionPoint);
 					m_ConnectionPoint = null;

@@ -43,16 +43,16 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
 					// Each handler gets its own sink and cookie, so adding the same delegate twice
 					// advises twice and needs two removals.
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
 					// The delegate is set after Advise, so an event that fires in between reaches
 					// a sink with no handler and is ignored.
-					_DDaldeRexCtrlEvents_SinkHelper.m_DrawDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					sinkHelper.m_DrawDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -70,13 +70,13 @@ namespace AlnoTec
 					// the loop breaks right after the one RemoveAt.
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
 						// Matches by delegate equality and removes just the first matching sink,
 						// leaving any duplicates subscribed.
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_DrawDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_DrawDelegate.Equals(value))
+						if (sinkHelper.m_DrawDelegate != null && sinkHelper.m_DrawDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							// count is the size before removal, so 1 means the list is now empty:
 							// the connection point is released and both fields reset so the next
 							// add calls Init again.
@@ -103,12 +103,12 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
-					_DDaldeRexCtrlEvents_SinkHelper.m_MouseMoveDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
+					sinkHelper.m_MouseMoveDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -122,11 +122,11 @@ namespace AlnoTec
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_MouseMoveDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_MouseMoveDelegate.Equals(value))
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						if (sinkHelper.m_MouseMoveDelegate != null && sinkHelper.m_MouseMoveDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							if (count <= 1)
 							{
 								Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -150,12 +150,12 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
-					_DDaldeRexCtrlEvents_SinkHelper.m_LButtonDownDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
+					sinkHelper.m_LButtonDownDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -169,11 +169,11 @@ namespace AlnoTec
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_LButtonDownDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_LButtonDownDelegate.Equals(value))
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						if (sinkHelper.m_LButtonDownDelegate != null && sinkHelper.m_LButtonDownDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							if (count <= 1)
 							{
 								Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -197,12 +197,12 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
-					_DDaldeRexCtrlEvents_SinkHelper.m_LButtonUpDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
+					sinkHelper.m_LButtonUpDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -216,11 +216,11 @@ namespace AlnoTec
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_LButtonUpDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_LButtonUpDelegate.Equals(value))
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						if (sinkHelper.m_LButtonUpDelegate != null && sinkHelper.m_LButtonUpDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							if (count <= 1)
 							{
 								Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -244,12 +244,12 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
-					_DDaldeRexCtrlEvents_SinkHelper.m_RButtonDownDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
+					sinkHelper.m_RButtonDownDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -263,11 +263,11 @@ namespace AlnoTec
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_RButtonDownDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_RButtonDownDelegate.Equals(value))
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						if (sinkHelper.m_RButtonDownDelegate != null && sinkHelper.m_RButtonDownDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							if (count <= 1)
 							{
 								Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -291,12 +291,12 @@ namespace AlnoTec
 					{
 						Init();
 					}
-					_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
+					_DDaldeRexCtrlEvents_SinkHelper sinkHelper = new _DDaldeRexCtrlEvents_SinkHelper();
 					int pdwCookie = 0;
-					m_ConnectionPoint.Advise(_DDaldeRexCtrlEvents_SinkHelper, out pdwCookie);
-					_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie = pdwCookie;
-					_DDaldeRexCtrlEvents_SinkHelper.m_RButtonUpDelegate = value;
-					m_aEventSinkHelpers.Add(_DDaldeRexCtrlEvents_SinkHelper);
+					m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
+					sinkHelper.m_dwCookie = pdwCookie;
+					sinkHelper.m_RButtonUpDelegate = value;
+					m_aEventSinkHelpers.Add(sinkHelper);
 				}
 			}
 			remove
@@ -310,11 +310,11 @@ namespace AlnoTec
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						_DDaldeRexCtrlEvents_SinkHelper _DDaldeRexCtrlEvents_SinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
-						if (_DDaldeRexCtrlEvents_SinkHelper.m_RButtonUpDelegate != null && _DDaldeRexCtrlEvents_SinkHelper.m_RButtonUpDelegate.Equals(value))
+						_DDaldeRexCtrlEvents_SinkHelper sinkHelper = (_DDaldeRexCtrlEvents_SinkHelper)m_aEventSinkHelpers[i];
+						if (sinkHelper.m_RButtonUpDelegate != null && sinkHelper.m_RButtonUpDelegate.Equals(value))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
-							m_ConnectionPoint.Unadvise(_DDaldeRexCtrlEvents_SinkHelper.m_dwCookie);
+							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 							if (count <= 1)
 							{
 								Marshal.ReleaseComObject(m_ConnectionPoint);
