@@ -32,11 +32,11 @@ namespace AlnoTec
 		/// A call for an event this sink was not created for is dropped, because its delegate stays
 		/// null.
 		/// </summary>
-		public void Draw(int OriginX, int OriginY, int other, double Zoom)
+		public void Draw(int hDC, int cx, int cy, double dScale)
 		{
 			if (m_DrawDelegate != null)
 			{
-				m_DrawDelegate(OriginX, OriginY, other, Zoom);
+				m_DrawDelegate(hDC, cx, cy, dScale);
 			}
 		}
 
