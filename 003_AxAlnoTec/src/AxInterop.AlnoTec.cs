@@ -470,8 +470,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LoadConfigure", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.LoadConfigure(lpszPathName);
-			return result;
+			return ocx.LoadConfigure(lpszPathName);
 		}
 		
 		public virtual bool SaveConfigure(string lpszPathName)
@@ -481,8 +480,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("SaveConfigure", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.SaveConfigure(lpszPathName);
-			return result;
+			return ocx.SaveConfigure(lpszPathName);
 		}
 		
 		/// <summary>
@@ -496,8 +494,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetFirstTool", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int result = ocx.GetFirstTool();
-			return result;
+			return ocx.GetFirstTool();
 		}
 		
 		/// <summary>
@@ -510,8 +507,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetNextTool", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int result = ocx.GetNextTool(pTool);
-			return result;
+			return ocx.GetNextTool(pTool);
 		}
 		
 		public virtual int GetTool(string lpszName)
@@ -521,8 +517,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetTool", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int result = ocx.GetTool(lpszName);
-			return result;
+			return ocx.GetTool(lpszName);
 		}
 		
 		public virtual string GetToolName(int pTool)
@@ -532,8 +527,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetToolName", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string result = ocx.GetToolName(pTool);
-			return result;
+			return ocx.GetToolName(pTool);
 		}
 		
 		public virtual bool EnableTool(int pTool, bool bEnable)
@@ -543,8 +537,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("EnableTool", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.EnableTool(pTool, bEnable);
-			return result;
+			return ocx.EnableTool(pTool, bEnable);
 		}
 		
 		/// <summary>
@@ -557,8 +550,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ShowEditor", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.ShowEditor(lpszTitle, lStyle);
-			return result;
+			return ocx.ShowEditor(lpszTitle, lStyle);
 		}
 		
 		public virtual bool ShowProperty(int pTool)
@@ -568,8 +560,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ShowProperty", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.ShowProperty(pTool);
-			return result;
+			return ocx.ShowProperty(pTool);
 		}
 		
 		/// <summary>
@@ -582,8 +573,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Execute", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.Execute(lIndex);
-			return result;
+			return ocx.Execute(lIndex);
 		}
 		
 		/// <summary>
@@ -597,8 +587,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("SetValue", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.SetValue(pTool, lID, lIndex, putVal);
-			return result;
+			return ocx.SetValue(pTool, lID, lIndex, putVal);
 		}
 		
 		/// <summary>
@@ -612,8 +601,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetValue", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.GetValue(pTool, lID, lIndex, ref retVal);
-			return result;
+			return ocx.GetValue(pTool, lID, lIndex, ref retVal);
 		}
 		
 		/// <summary>
@@ -627,8 +615,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetImageBuffer", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int result = ocx.GetImageBuffer(pTool, ref width, ref height, ref chNum);
-			return result;
+			return ocx.GetImageBuffer(pTool, ref width, ref height, ref chNum);
 		}
 		
 		/// <summary>
@@ -652,8 +639,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GetToolType", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int result = ocx.GetToolType(pTool);
-			return result;
+			return ocx.GetToolType(pTool);
 		}
 		
 		/// <summary>
@@ -667,8 +653,7 @@ namespace AxAlnoTec
 				throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("SetImageBuffer", 
 					System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			bool result = ocx.SetImageBuffer(pTool, width, height, format, bits);
-			return result;
+			return ocx.SetImageBuffer(pTool, width, height, format, bits);
 		}
 		
 		/// <summary>
