@@ -13,16 +13,16 @@ namespace AxAlnoTec
 	[ClassInterface(ClassInterfaceType.None)]
 	public class AxDaldeRexCtrlEventMulticaster : AlnoTec._DDaldeRexCtrlEvents
 	{
-		 private AxDaldeRexCtrl parent;
-		 
-		 /// <summary>
-		 /// The parent supplies the Raise methods that every callback forwards to. It is set once
-		 /// and never replaced.
-		 /// </summary>
-		 public AxDaldeRexCtrlEventMulticaster(AxDaldeRexCtrl parent)
-		 {
-			  this.parent = parent;
-		 }
+		private AxDaldeRexCtrl parent;
+		
+		/// <summary>
+		/// The parent supplies the Raise methods that every callback forwards to. It is set once
+		/// and never replaced.
+		/// </summary>
+		public AxDaldeRexCtrlEventMulticaster(AxDaldeRexCtrl parent)
+		{
+			this.parent = parent;
+		}
 		
 		/// <summary>
 		/// hDC arrives as a 32-bit int, so a handler has to widen it to an IntPtr before using it
