@@ -65,7 +65,6 @@ Public Class Form1
         Dim strToolName As String
         Dim retbool As Boolean
         Dim ValStr As Object
-        Dim Val As Double
 
         strToolName = TextBox1.Text
         ToolId = AxDaldeRexCtrl1.GetTool(strToolName)
@@ -74,9 +73,8 @@ Public Class Form1
             System.Windows.Forms.MessageBox.Show("工具ID必须是整数", "获取工具数据")
             Exit Sub
         End If
-        Val = 0.0
         ' The Object is seeded with a Double 0.0 before GetValue fills it by reference.
-        ValStr = Val
+        ValStr = 0.0
 
         retbool = AxDaldeRexCtrl1.GetValue(ToolId, Propid, 0, ValStr)
         If (retbool = True) Then
